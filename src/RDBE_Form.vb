@@ -7,8 +7,8 @@ Public Class RDBE_Form
     ''' Sleep blocks the calling thread. Because it runs on the UI thread here, the form neither
     ''' repaints nor answers input while it waits.
     ''' </summary>
-    <DllImport("kernel32", SetLastError:=True)> _
-            Private Shared Sub Sleep(ByVal dwMilliseconds As Integer)
+    Private Shared Sub Sleep(ByVal dwMilliseconds As Integer)
+        System.Threading.Thread.Sleep(dwMilliseconds)
     End Sub
 
     Public Sub New()
