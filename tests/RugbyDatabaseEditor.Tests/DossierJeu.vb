@@ -22,7 +22,8 @@ Public MustInherit Class DossierJeu
         Directory.Delete(jeu, True)
     End Sub
 
-    ' Runs the converter on a database of Database/ as RDBE_Form does, -e or -i.
+    ' Runs the converter on a database of Database/ as RDBE_Form does, -e or -i. Before -e the CSV
+    ' files are deleted, so that what is loaded next comes from that database alone.
     Protected Sub convertir(ByVal mode As String, ByVal cdb As String)
         If mode = "-e" Then
             For Each csv As String In Directory.GetFiles(db, "*.csv")
