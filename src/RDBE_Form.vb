@@ -248,6 +248,7 @@ Public Class RDBE_Form
         Do
             Sleep(100)
         Loop Until P.HasExited()
+        P.Close()
     End Sub
 
 

@@ -744,13 +744,18 @@ Public Class RugbyDatabase
     ''' relations link the tables, so the order has no other effect.
     ''' </summary>
     Public Sub load()
-        Me.loadPays()
-        Me.loadPoste()
-        Me.loadMaillotCouleur()
-        Me.loadStade()
-        Me.loadRugbymen()
-        Me.loadEquipe()
-        Me.loadSponsor()
+        Try
+            Me.loadPays()
+            Me.loadPoste()
+            Me.loadMaillotCouleur()
+            Me.loadStade()
+            Me.loadRugbymen()
+            Me.loadEquipe()
+            Me.loadSponsor()
+        Finally
+            ' A loader that throws skips its own FileClose; this closes the file it left open.
+            FileClose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -786,9 +791,9 @@ Public Class RugbyDatabase
             PrintLine(fichier, r(0) & ";" & r(1) & ";" & r(2) & ";" & r(3) & ";" & r(4) & ";" & _
                   r(5) & ";" & r(6) & ";" & r(7) & ";" & ns & ";" & r(9) & ";" & r(10) & ";" & _
                   r(11) & ";" & r(12) & ";" & r(13) & ";" & r(14) & ";" & r(15) & ";" & r(16) & ";" & _
-                  r(17) & ";" & r(18) & ";" & r(19) & ";" & r(20) & ";" & r(21) & ";" & r(22) & ";" & _
-                  r(23) & ";" & r(24) & ";" & r(25) & ";" & r(26) & ";" & r(27) & ";" & r(28) & ";" & _
-                  r(29) & ";" & r(30) & ";" & r(31) & ";" & r(32) & ";" & r(33) & ";" & r(34) & ";" & _
+                  r(17) & ";" & r(18) & ";" & ftoa(r(19)) & ";" & ftoa(r(20)) & ";" & ftoa(r(21)) & ";" & ftoa(r(22)) & ";" & _
+                  ftoa(r(23)) & ";" & ftoa(r(24)) & ";" & ftoa(r(25)) & ";" & ftoa(r(26)) & ";" & ftoa(r(27)) & ";" & ftoa(r(28)) & ";" & _
+                  ftoa(r(29)) & ";" & ftoa(r(30)) & ";" & ftoa(r(31)) & ";" & ftoa(r(32)) & ";" & r(33) & ";" & r(34) & ";" & _
                   r(35) & ";" & r(36) & ";" & r(37) & ";" & r(38) & ";" & r(39) & ";" & r(40) & ";" & r(41))
         Next
         FileClose(fichier)
@@ -817,7 +822,7 @@ Public Class RugbyDatabase
             End If
             PrintLine(fichier, r(0) & ";" & r(1) & ";" & r(2) & ";" & r(3) & ";" & r(4) & ";" & _
                       r(5) & ";" & r(6) & ";" & r(7) & ";" & r(8) & ";" & r(9) & ";" & nEcriture & ";" & _
-                      [nExt] & ";" & r(12) & ";" & r(13) & ";" & r(14) & ";" & r(15) & ";" & r(16))
+                      [nExt] & ";" & r(12) & ";" & ftoa(r(13)) & ";" & r(14) & ";" & r(15) & ";" & r(16))
         Next
         FileClose(fichier)
     End Sub
@@ -857,6 +862,12 @@ Public Class RugbyDatabase
         Catch exp As Exception
             Return 0
         End Try
+    End Function
+
+    ' Double en string, avec le "." de ni que atof relit, quelle que soit la culture. DBNull
+    ' donne une chaine vide, comme la concatenation.
+    Private Function ftoa(ByVal d As Object) As String
+        Return Convert.ToString(d, ni)
     End Function
 
     ' string en Int32. On doit asserer avec les tests pour verifier que ce n est pas une

@@ -162,7 +162,7 @@ Public Class RugbyExcel
         ' Sauvegarde
         wb.SaveAs(savepath)
 
-        wf.Hide()
+        wf.Close()
 
         app.DisplayAlerts = True
 
@@ -171,10 +171,35 @@ Public Class RugbyExcel
     Public Sub save()
         app.DisplayAlerts = False
 
-        ' 6 is Excel's CSV format, and sheet-level SaveAs writes only that sheet.
+        ' 6 is Excel's CSV format, and sheet-level SaveAs writes only that sheet. Its fields are
+        ' separated by ",", so each file is then written again with the ";" that load and the
+        ' converter read.
         wsEquipe.SaveAs(path & "\Equipe.csv", 6)
+        pointVirgule(path & "\Equipe.csv")
         wsRugbymen.SaveAs(path & "\Rugbymen.csv", 6)
+        pointVirgule(path & "\Rugbymen.csv")
         wsStade.SaveAs(path & "\Stade.csv", 6)
+        pointVirgule(path & "\Stade.csv")
 
+    End Sub
+
+    Private Sub pointVirgule(ByVal fichierCsv As String)
+        Dim lignes As New List(Of String)
+        Dim fichier As Integer = FreeFile()
+        FileOpen(fichier, fichierCsv, OpenMode.Input, OpenAccess.Read)
+        While Not EOF(fichier)
+            ' A field that holds "," comes in quotes, which the parser takes off.
+            Dim lecteur As New FileIO.TextFieldParser(New IO.StringReader(LineInput(fichier)))
+            lecteur.SetDelimiters(",")
+            lecteur.TrimWhiteSpace = False
+            lignes.Add(String.Join(";", lecteur.ReadFields()))
+        End While
+        FileClose(fichier)
+        fichier = FreeFile()
+        FileOpen(fichier, fichierCsv, OpenMode.Output, OpenAccess.Write)
+        For Each ligne As String In lignes
+            PrintLine(fichier, ligne)
+        Next
+        FileClose(fichier)
     End Sub
 End Class

@@ -152,10 +152,16 @@ Public Class Worksheet
         End Get
     End Property
 
-    ' Writes this sheet alone as ";" text; 6, Excel's CSV, is the one format RugbyExcel asks for.
+    ' Writes this sheet alone in 6, Excel's CSV, the one format RugbyExcel asks for: "," between cells,
+    ' and a cell that holds "," or a quote in quotes, its quotes doubled.
     Public Sub SaveAs(ByVal Filename As String, ByVal FileFormat As Integer)
-        File.WriteAllLines(Filename, texte())
+        File.WriteAllLines(Filename, lignes.ConvertAll(Function(cellules) String.Join(",", cellules.Select(AddressOf csv))))
     End Sub
+
+    Private Shared Function csv(ByVal cellule As String) As String
+        If cellule.Contains(",") Or cellule.Contains("""") Then Return """" & cellule.Replace("""", """""") & """"
+        Return cellule
+    End Function
 
     Friend Function texte() As List(Of String)
         Return lignes.ConvertAll(Function(cellules) String.Join(";", cellules))

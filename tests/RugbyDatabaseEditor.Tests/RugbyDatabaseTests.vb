@@ -18,7 +18,14 @@ Public Class RugbyDatabaseTests
         modifie.Tables("Rugbymen").Rows(1)(1) = "Martin"
         modifie.Tables("Equipe").Rows(0)(10) = True
         modifie.Tables("Stade").Rows(1)(2) = "Le Parc"
-        rdb.save()
+        ' Under a culture with a decimal comma, as the game's French players have.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            rdb.save()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         convertir("-i", "Club.cdb")
 
         convertir("-e", "Club.cdb")
