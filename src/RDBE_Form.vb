@@ -1,6 +1,3 @@
-Imports System.Runtime.InteropServices
-
-
 Public Class RDBE_Form
 
     ''' <summary>

@@ -1,8 +1,6 @@
 Option Strict Off
 Imports System.Globalization
-Imports System.IO
 Imports System.Data
-Imports System.Data.OleDb
 Imports Microsoft.VisualBasic
 
 ''' <summary>
