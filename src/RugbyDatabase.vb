@@ -38,12 +38,11 @@ Public Class RugbyDatabase
         initRugbymen()
         initEquipe()
         initSponsor()
-        Dim m_myCultureInfo As CultureInfo = CultureInfo.InstalledUICulture
         ' Clone gives a writable copy, so changing the separator does not touch the culture
         ' object itself. ni is set after the init calls; those methods parse no numbers. Any
         ' parsing added to them would run with ni still Nothing, and Double.Parse would then
         ' use the current culture.
-        Me.ni = CType(m_myCultureInfo.NumberFormat.Clone(), System.Globalization.NumberFormatInfo)
+        Me.ni = CType(CultureInfo.InstalledUICulture.NumberFormat.Clone(), System.Globalization.NumberFormatInfo)
         ' Only the decimal separator is pinned here; the group separator and the other symbols
         ' still come from the installed culture.
         Me.ni.NumberDecimalSeparator = "."
@@ -625,10 +624,6 @@ Public Class RugbyDatabase
         Dim items() As String
         Dim fichier As Integer = FreeFile()
         FileOpen(fichier, path + "\Rugbymen.csv", OpenMode.Input, OpenAccess.Read)
-        Dim myFileLen As Long
-
-        myFileLen = LOF(fichier)
-
         Dim ligne As String
         While Not EOF(fichier)
             ligne = LineInput(fichier)
@@ -767,7 +762,6 @@ Public Class RugbyDatabase
     End Sub
 
     Public Sub saveRugbymen()
-        Dim premier As Boolean = True
         Dim fichier As Integer = FreeFile()
         FileOpen(fichier, path + "\Rugbymen.csv", OpenMode.Output, OpenAccess.Write)
         Dim r As DataRow
@@ -798,7 +792,6 @@ Public Class RugbyDatabase
     End Sub
 
     Public Sub saveEquipe()
-        Dim premier As Boolean = True
         Dim fichier As Integer = FreeFile()
         FileOpen(fichier, path + "\Equipe.csv", OpenMode.Output, OpenAccess.Write)
         Dim r As DataRow
@@ -826,7 +819,6 @@ Public Class RugbyDatabase
     End Sub
 
     Public Sub saveStade()
-        Dim premier As Boolean = True
         Dim fichier As Integer = FreeFile()
         FileOpen(fichier, path + "\Stade.csv", OpenMode.Output, OpenAccess.Write)
         Dim r As DataRow
