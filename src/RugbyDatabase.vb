@@ -14,7 +14,7 @@ Public Class RugbyDatabase
     Dim path As String
     Dim szx As Type
     Dim i32x As Type
-    Dim f32x As Type
+    Dim f64x As Type
     Dim boolx As Type
 
     ''' <summary>
@@ -24,9 +24,9 @@ Public Class RugbyDatabase
     Public Sub New(ByVal _path As String)
         szx = Type.GetType("System.String")
         i32x = Type.GetType("System.Int32")
-        ' f32x holds Double, the type atof returns, so the f columns take its result without
+        ' f64x holds Double, the type atof returns, so the f columns take its result without
         ' conversion.
-        f32x = Type.GetType("System.Double")
+        f64x = Type.GetType("System.Double")
         boolx = Type.GetType("System.Boolean")
 
         path = _path
@@ -254,20 +254,20 @@ Public Class RugbyDatabase
         Me.dtRugbymen.Columns.Add(New DataColumn("Poste_ter", i32x))
         Me.dtRugbymen.Columns.Add(New DataColumn("iValeur", i32x))
         Me.dtRugbymen.Columns.Add(New DataColumn("iPotentiel", i32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fAcceleration", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fAgilite", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fVisionJeu", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fPositionnement", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fDetermination", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fPied", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fEndurance", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fMelee", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fPhysique", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fPlaquage", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fVitesse", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fPasse", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fTravailEquipe", f32x))
-        Me.dtRugbymen.Columns.Add(New DataColumn("fForme", f32x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fAcceleration", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fAgilite", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fVisionJeu", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fPositionnement", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fDetermination", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fPied", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fEndurance", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fMelee", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fPhysique", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fPlaquage", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fVitesse", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fPasse", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fTravailEquipe", f64x))
+        Me.dtRugbymen.Columns.Add(New DataColumn("fForme", f64x))
         Me.dtRugbymen.Columns.Add(New DataColumn("iMeneur", i32x))
         Me.dtRugbymen.Columns.Add(New DataColumn("iMechancete", i32x))
         Me.dtRugbymen.Columns.Add(New DataColumn("iAdresse", i32x))
@@ -316,7 +316,7 @@ Public Class RugbyDatabase
         Me.dtEquipe.Columns("bMaillotExtNoir").AllowDBNull = False
         Me.dtEquipe.Columns("bMaillotExtNoir").DefaultValue = False
         Me.dtEquipe.Columns.Add(New DataColumn("Sponsor", i32x))
-        Me.dtEquipe.Columns.Add(New DataColumn("fRecetteAn_Sponsor", f32x))
+        Me.dtEquipe.Columns.Add(New DataColumn("fRecetteAn_Sponsor", f64x))
         Me.dtEquipe.Columns.Add(New DataColumn("iNiveau_Equipe", i32x))
         Me.dtEquipe.Columns.Add(New DataColumn("iPrestige_Histoire", i32x))
         Me.dtEquipe.Columns.Add(New DataColumn("sAdresse", szx))
@@ -796,7 +796,7 @@ Public Class RugbyDatabase
         FileOpen(fichier, path + "\Equipe.csv", OpenMode.Output, OpenAccess.Write)
         Dim r As DataRow
         Dim nEcriture As Integer
-        Dim [nExt] As Integer
+        Dim nExtNoir As Integer
         ' The header and the line written below must keep the field order that loadEquipe
         ' reads, with the two Boolean columns written as 1 or 0.
         PrintLine(fichier, "EquipeID;VraiNomEquipe;NomEquipe;Initiales;Logo;Pays;Stade;Maillot;CouleurMaillot;CouleurMaillotExterieur;MaillotEcritureNoir;MaillotExtEcritureNoir;SponsorPrincipal;RecetteAnneeSponsor;Niveau;PrestigeHistoire;Adresse")
@@ -807,13 +807,13 @@ Public Class RugbyDatabase
                 nEcriture = 0
             End If
             If r(11) Then
-                [nExt] = 1
+                nExtNoir = 1
             Else
-                [nExt] = 0
+                nExtNoir = 0
             End If
             PrintLine(fichier, r(0) & ";" & r(1) & ";" & r(2) & ";" & r(3) & ";" & r(4) & ";" & _
                       r(5) & ";" & r(6) & ";" & r(7) & ";" & r(8) & ";" & r(9) & ";" & nEcriture & ";" & _
-                      [nExt] & ";" & r(12) & ";" & ftoa(r(13)) & ";" & r(14) & ";" & r(15) & ";" & r(16))
+                      nExtNoir & ";" & r(12) & ";" & ftoa(r(13)) & ";" & r(14) & ";" & r(15) & ";" & r(16))
         Next
         FileClose(fichier)
     End Sub
